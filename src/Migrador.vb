@@ -352,7 +352,12 @@ Public Class Migrador
                 Exit Sub
             End If
 
-            Me.DSMigrador.Merge(New DBF(txtCarpeta.Text).GetAct)
+            ' The grid is unbound while the rows go in: Mono's grid, bound to the empty list, adds
+            ' a blank row of its own to it when the merge refills it.
+            Dim actlista As DataTable = New DBF(txtCarpeta.Text).GetAct
+            dgvProductos.DataSource = Nothing
+            Me.DSMigrador.Merge(actlista)
+            dgvProductos.DataSource = ActlistaBindingSource
 
             tssRegistrosProductos.Text = (dgvProductos.RowCount - 1).ToString & " Registros"
 
