@@ -2,7 +2,8 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Answers, in order, the modal dialogs that an action of the form opens (message boxes, InputBox,
-''' the folder dialog), as a user would with the given button, and keeps what each message box said.
+''' the folder dialog), as a user would with the given button, and keeps what each one showed: the
+''' message of a message box, the text in the box of an InputBox.
 ''' </summary>
 Friend Class Dialogos
     Private ReadOnly _respuestas As New Queue(Of Action(Of Form))
@@ -30,7 +31,11 @@ Friend Class Dialogos
                 For Each f In Application.OpenForms.Cast(Of Form)().ToList()
                     If f.Modal AndAlso f.Visible AndAlso atendidos.Add(f) Then
                         Dim texto = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                        If texto IsNot Nothing Then Mensajes.Add(CStr(texto.GetValue(f)))
+                        If texto IsNot Nothing Then
+                            Mensajes.Add(CStr(texto.GetValue(f)))
+                        ElseIf Controles(f).OfType(Of TextBox)().Any() Then
+                            Mensajes.Add(Controles(f).OfType(Of TextBox)().First().Text)
+                        End If
                         If _respuestas.Count = 0 Then
                             f.DialogResult = DialogResult.Cancel
                         Else
