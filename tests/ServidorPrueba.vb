@@ -26,6 +26,14 @@ Public Class ServidorPrueba
         Cadena = $"Data Source=127.0.0.1,{puerto};Initial Catalog=SIGA;User ID=sa;Password=siga"
     End Sub
 
+    ''' <summary>Runs a statement and returns the number of rows it changed.</summary>
+    Public Function Ejecutar(sql As String) As Integer
+        Using conexion As New SqlConnection(Cadena)
+            conexion.Open()
+            Return New SqlCommand(sql, conexion).ExecuteNonQuery()
+        End Using
+    End Function
+
     Public Function Consultar(sql As String) As DataTable
         Dim tabla As New DataTable()
         Using adaptador As New SqlDataAdapter(sql, Cadena)
