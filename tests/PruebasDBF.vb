@@ -35,6 +35,7 @@ Public Class PruebasDBF
         Assert.Empty(dialogos.Mensajes)
         Assert.Equal("4 Registros", _form.stsEstadoProductos.Items("tssRegistrosProductos").Text)
         Assert.Equal(5, _form.dgvProductos.RowCount)
+        Assert.Equal(4, _form.DSMigrador.actlista.Columns.Count)
         Dim actlista = _form.DSMigrador.actlista.ToList()
         Assert.Equal({"A001", "A002", "A004", ""}, actlista.Select(Function(r) r.cod_art.Trim()))
         Assert.Equal("A001      ", actlista(0).cod_art)

@@ -16,6 +16,7 @@ Public Class PruebasInicio
                     principal.Close()
                 End If
             End Sub
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-AR")
         AddHandler Application.Idle, alEsperar
         Try
             app.Run(New String() {})
@@ -25,6 +26,8 @@ Public Class PruebasInicio
 
         Dim version As String = GetType(Migrador).Assembly.GetName().Version.ToString()
         Assert.Equal("Comercial Ejemplo - Migrador de Articulos (SIGA 19.12.20.1) - Version: " & version, titulo)
+        Assert.Equal(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
+        Assert.Equal("dd/MM/yyyy", Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern)
         Assert.NotNull(presentacion)
         Assert.True(presentacion.IsDisposed)
     End Sub
