@@ -80,6 +80,8 @@ Public Class Migrador
 
         Try
 
+            btnMigrarProductos.Enabled = False
+            myTransaction = Nothing
             Me.CreateConnection()
             myConnection.Open()
             myTransaction = myConnection.BeginTransaction
@@ -180,11 +182,11 @@ Public Class Migrador
 
                     If Not ex.Message.Contains("Infracción de la restricción PRIMARY KEY") Then
 
+                        ErrorArt = ErrorArt + 1
                         If MessageBox.Show(ex.Message & vbCr & "---------------------------------" & vbCr & Sql & " sigue?", Me.Text,
                                         MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
                             Exit For
                         End If
-                        ErrorArt = ErrorArt + 1
 
                     End If
                     ex = Nothing
@@ -210,10 +212,11 @@ Public Class Migrador
             End If
 
         Catch ex As Exception
-            myTransaction.Rollback()
+            If myTransaction IsNot Nothing Then myTransaction.Rollback()
             MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Finally
             myConnection.Close()
+            btnMigrarProductos.Enabled = True
         End Try
 
 

@@ -96,6 +96,31 @@ Public Class PruebasMigracion
     End Sub
 
     <Fact>
+    Public Sub UnSegundoClicMientrasMigraNoArrancaOtraMigracion()
+        Preparar()
+        Dim reloj As New Timer With {.Interval = 1}
+        AddHandler reloj.Tick, Sub()
+                                   reloj.Stop()
+                                   _form.btnMigrarProductos.PerformClick()
+                               End Sub
+        reloj.Start()
+
+        Assert.Equal({"4 Productos fueron migrados con exito!!!!"}, Migrar(Dialogos.Pulsar("OK")))
+        Assert.False(reloj.Enabled)
+        Assert.True(_form.btnMigrarProductos.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub UnaConexionQueNoSeAbreMuestraElErrorTambienTrasUnaMigracion()
+        Preparar()
+        Migrar(Dialogos.Pulsar("OK"))
+        Call New Dialogos(Dialogos.Pulsar("OK", "Servidor=nadie")).Ejecutar(Sub() _form.cmdSql.PerformClick())
+
+        Assert.Contains("servidor", Assert.Single(Migrar(Dialogos.Pulsar("OK"))))
+        Assert.Equal(3L, _servidor.Consultar("SELECT COUNT(*) FROM Productos").Rows(0)(0))
+    End Sub
+
+    <Fact>
     Public Sub ConexionSqlCambiaLaCadenaYUnaRespuestaVaciaLaConserva()
         Dim dialogos As New Dialogos(Dialogos.Pulsar("OK", _servidor.Cadena), Dialogos.Pulsar("OK", ""), Dialogos.Pulsar("Cancel"))
         dialogos.Ejecutar(Sub()
