@@ -346,7 +346,11 @@ Module Module1
             .AppendLine("Direccion = '" & TextoSql(direccion) & "', ")
             .AppendLine("IdLocalidad = " & idLocalidad & ", ")
             .AppendLine("Telefono = '" & TextoSql(telefono) & "', ")
-            .AppendLine("FechaNacimiento = '" & ObtenerFecha(fechaNacimiento, False) & "', ")
+            If (fechaNacimiento = Date.MinValue) Then
+                .AppendLine("FechaNacimiento = NULL, ")
+            Else
+                .AppendLine("FechaNacimiento = '" & ObtenerFecha(fechaNacimiento, False) & "', ")
+            End If
             .AppendLine("NroOperacion = " & nroOperacion & ", ")
             .AppendLine("CorreoElectronico = '" & TextoSql(correoElectronico) & "', ")
             .AppendLine("Celular = '" & TextoSql(celular) & "', ")

@@ -77,6 +77,12 @@ Public Class PruebasModule1
         Assert.Equal({"A", "Admin"}, auditoria.Take(2))
         Assert.StartsWith(Date.Now.ToString("yyyyMMdd "), CStr(auditoria(2)))
         Assert.Equal(actualizado, auditoria.Skip(3))
+
+        Assert.Equal(1, _servidor.Ejecutar(Clientes_U("DNI", "20111222", "O'Brien Juan", "Fanta", "Calle 1", 5, "4555", Date.MinValue, 8, "a@b", "11",
+                                                       "Taller", "Calle 2", "4666", "t@b", 4, #3/3/2000#, #1/5/2024#, 10, "DNI", "123",
+                                                       2, 1, " ", "DNI", "1", " ", 3, "Z1", 1000, 6, 2.5D, False, "FA", 2, 3, "IB-1",
+                                                       True, True, False)))
+        Assert.Equal(DBNull.Value, Fila("SELECT FechaNacimiento FROM Clientes")(0))
     End Sub
 
     <Fact>
