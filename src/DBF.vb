@@ -54,12 +54,15 @@ Public Class DBF
     End Function
 
     ''' <summary>
-    ''' Returns the 8.3 short form of a path that must already exist. The buffer holds 260
-    ''' characters; a longer result is not written into it.
+    ''' Returns the 8.3 short form of a path that must already exist; a path that does not
+    ''' exist throws FileNotFoundException. The buffer holds 260 characters; a longer result is
+    ''' not written into it.
     ''' </summary>
     Private Function GetShortPathName(fullName As String) As String
         Dim sb As New StringBuilder(260)
-        GetShortPathName(fullName, sb, 260)
+        If GetShortPathName(fullName, sb, 260) = 0 Then
+            Throw New FileNotFoundException("No existe el archivo " & fullName, fullName)
+        End If
         Return sb.ToString()
     End Function
 
