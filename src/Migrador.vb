@@ -254,10 +254,7 @@ Public Class Migrador
                 myConnection.Open()
             End If
 
-            Dim da As DbDataAdapter = myProvider.CreateDataAdapter
             myCommand = myProvider.CreateCommand
-
-            Dim ds As New DataSet
 
             myCommand.Connection = myConnection
             If Not myTransaction Is Nothing Then
@@ -268,10 +265,7 @@ Public Class Migrador
 
             myCommand.CommandText = sp
 
-            Dim msg As String
-
-            Dim row As Integer = myCommand.ExecuteNonQuery()
-            msg = ""
+            myCommand.ExecuteNonQuery()
 
         Catch ex As Exception
             Throw ex
