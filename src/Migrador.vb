@@ -116,9 +116,9 @@ Public Class Migrador
                     pgb.Value = i
 
 
-                    If Not String.IsNullOrEmpty(R.cod_art.ToString.Trim) Then
+                    If Not String.IsNullOrEmpty(R.cod_art.Trim) Then
 
-                        Dim CodProducto As String = Strings.Left(R.cod_art.ToString.Trim, 15)
+                        Dim CodProducto As String = Strings.Left(R.cod_art.Trim, 15)
 
 
 
@@ -128,7 +128,7 @@ Public Class Migrador
                         Command.Parameters.AddWithValue("@IdProducto", CodProducto)
                         DR = Command.ExecuteReader
                         DR.Read()
-                        ExisteRegistro = CBool((DR.GetValue(0) = 1))
+                        ExisteRegistro = CBool(DR.GetValue(0) = 1)
                         DR.Close()
                         DR = Nothing
                         Command = Nothing

@@ -250,7 +250,7 @@ Module Module1
             ' Nothing and an empty string both give NULL here. The plain text fields above store
             ' '' for the same input.
             If Not String.IsNullOrEmpty(IdTipoComprobante) Then
-                .Append(" '" & TextoSql(IdTipoComprobante.ToString) & "', ")
+                .Append(" '" & TextoSql(IdTipoComprobante) & "', ")
             Else
                 .AppendLine("NULL, ")
             End If
@@ -268,7 +268,7 @@ Module Module1
             End If
 
             If Not String.IsNullOrEmpty(IngresosBrutos) Then
-                .Append(" '" & TextoSql(IngresosBrutos.ToString) & "', ")
+                .Append(" '" & TextoSql(IngresosBrutos) & "', ")
             Else
                 .AppendLine("NULL, ")
             End If
