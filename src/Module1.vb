@@ -852,7 +852,7 @@ Module Module1
 
             ' A zero size writes NULL for both the size and the unit, so idUnidadDeMedida is
             ' ignored in that case.
-            If tamano = Decimal.Zero Or tamano = Decimal.Zero Then
+            If tamano = Decimal.Zero Then
                 .Append("  ,null")
                 .Append("  ,null")
             Else
