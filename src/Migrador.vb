@@ -59,9 +59,9 @@ Public Class Migrador
 
 #End Region
 
-#Region "Solapa %Tab% *******************************************************************"
+#Region "Solapa Productos"
 
-#Region "Botones Solapa %Tab%"
+#Region "Botones Solapa Productos"
 
     Private Sub btnMigrarProductos_Click(sender As System.Object, e As System.EventArgs) Handles btnMigrarProductos.Click
 
